@@ -547,6 +547,29 @@ Module basCommon
     ''' past the first character adds "1". For example, "A9" gives "B0", "ZZ" gives "1AA", and
     ''' an empty string gives "1".
     ''' </summary>
+    ''' <summary>
+    ''' Encrypts Text for the current Windows user, so that a stored connection string holds no
+    ''' plain password. Decrypt gives the text back.
+    ''' </summary>
+    Public Function Encrypt(ByVal Text As String) As String
+        Dim Data As Byte() = System.Text.Encoding.UTF8.GetBytes(Text)
+        Data = System.Security.Cryptography.ProtectedData.Protect(Data, Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser)
+        Return Convert.ToBase64String(Data)
+    End Function
+
+    ''' <summary>
+    ''' Returns "" when Text is no value that Encrypt gave for this user.
+    ''' </summary>
+    Public Function Decrypt(ByVal Text As String) As String
+        Try
+            Dim Data As Byte() = Convert.FromBase64String(Text)
+            Data = System.Security.Cryptography.ProtectedData.Unprotect(Data, Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser)
+            Return System.Text.Encoding.UTF8.GetString(Data)
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
+
     Public Function AutoNumChar(ByVal num As String) As String
         Dim temp, temp2, Str As String, Char_Num As Integer
         If num.Length = 0 Then num = "0" & num

@@ -579,6 +579,22 @@ Public Class frmContent
     End Sub
 
     ''' <summary>
+    ''' 16x16-bild vom bildschirm in datenbanktabelle speichern
+    ''' </summary>
+    Private Sub ToolStripButtonIconScreen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim C1 As DataGridViewCell = GetCurrentCell()
+        If Not C1 Is Nothing Then
+            Dim FRubber As New frmRubberRectangle
+            FRubber.FixedSize = New Drawing.Size(16, 16)
+            FRubber.ShowDialog()
+            With FRubber.Rectangle
+                AddPicture(CreateScreenshot(.Left, .Top, .Width, .Height), C1)
+            End With
+            FRubber.Dispose()
+        End If
+    End Sub
+
+    ''' <summary>
     ''' screenshot (jpg) erzeugt
     ''' </summary>
     ''' <param name="left"></param>

@@ -30,6 +30,16 @@ Partial Public Class frmRubberRectangle
         End If
     End Sub
 
+    ''' <summary>
+    ''' A frame of FixedSize follows the mouse until a button is released.
+    ''' </summary>
+    Private Sub StartFixed()
+        Me._Rectangle = New Drawing.Rectangle(MousePosition, Me.FixedSize)
+        Me.DrawRect()
+        AddHandler Me.MouseMove, AddressOf ctl_MouseMoveFixed
+        AddHandler Me.MouseUp, AddressOf ctl_MouseUp2
+    End Sub
+
     Private Sub Complete()
         ' Store the result before the selection is cleared.
         Me._Rectangle = Me.CheckRect

@@ -1,0 +1,152 @@
+''' <summary>
+''' Base of the tests: a fresh settings key and a temporary folder for each test, the program's
+''' main form shown, and answers for the modal dialogs that the program's code opens, given from
+''' a timer that ticks in the dialog's own message loop.
+''' </summary>
+Public MustInherit Class FormTest
+    Implements IDisposable
+
+    Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+    Private ReadOnly Tickers As New List(Of Timer)
+    Private ReadOnly Forms As New List(Of Form)
+    ''' <summary>Titles of the dialogs that opened without an answer waiting; they were closed.</summary>
+    Protected ReadOnly Unanswered As New List(Of String)
+    Protected ReadOnly Temp As String = IO.Path.Combine(IO.Path.GetTempPath(), "CalneRioTest" & Guid.NewGuid.ToString("N"))
+
+    Protected Sub New()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\CALDATEC", False)
+        IO.Directory.CreateDirectory(Temp)
+    End Sub
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        For Each t In Tickers
+            t.Dispose()
+        Next
+        For Each f In Forms
+            f.Dispose()
+        Next
+        IO.Directory.Delete(Temp, True)
+    End Sub
+
+    ''' <summary>A new main form, shown; the tests start it as `ed` does, empty.</summary>
+    Protected Function NewContent() As frmContent
+        Dim frm As New frmContent
+        Forms.Add(frm)
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>Each action answers the next modal dialog that opens; later ones are closed.</summary>
+    Protected Sub Answer(ParamArray Actions As Action(Of Form)())
+        Dim Pending As New Queue(Of Action(Of Form))(Actions)
+        Dim Seen As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim Ticker As New Timer With {.Interval = 50}
+        Tickers.Add(Ticker)
+        AddHandler Ticker.Tick,
+            Sub()
+                Dim Top As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                If Not Top.Modal Or Seen.Contains(Top) Then Return
+                Seen.Add(Top)
+                If Pending.Count > 0 Then
+                    Pending.Dequeue()(Top)
+                Else
+                    Unanswered.Add(Top.Text)
+                    Top.Close()
+                End If
+            End Sub
+        Ticker.Start()
+    End Sub
+
+    Private Shared Function Field(ByVal Target As Object, ByVal Name As String) As Object
+        Dim t As Type = Target.GetType
+        Do Until t.GetField(Name, Hidden) IsNot Nothing
+            t = t.BaseType
+        Loop
+        Return t.GetField(Name, Hidden).GetValue(Target)
+    End Function
+
+    ''' <summary>Answers a file dialog with the file name Path.</summary>
+    Protected Shared Function ChooseFile(ByVal Path As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim Dialog As Object = Field(f, "owner")
+                   CType(Field(Dialog, "fileNameComboBox"), ComboBox).Text = Path
+                   CType(Field(Dialog, "openSaveButton"), Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Answers the folder dialog with the folder Path.</summary>
+    Protected Shared Function ChooseFolder(ByVal Path As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim Dialog As Object = Field(f, "owner")
+                   Dialog.GetType.GetField("selectedPath", Hidden).SetValue(Dialog, Path)
+                   CType(Field(Dialog, "okButton"), Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Clicks the dialog's button with this text (Yes, No, OK, Cancel).</summary>
+    Protected Shared Function Press(ByVal Text As String, Optional ByVal Seen As List(Of String) = Nothing) As Action(Of Form)
+        Return Sub(f)
+                   If Seen IsNot Nothing Then Seen.Add(CStr(Field(f, "msgbox_text")))
+                   Dim Buttons = From b In AllControls(f).OfType(Of Button)() Where b.Text = Text
+                   Buttons.First.PerformClick()
+               End Sub
+    End Function
+
+    Protected Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(cc) {cc}.Concat(AllControls(cc)))
+    End Function
+
+    ''' <summary>Sample data: Items (auto-increment ID, Name, Picture as base64Binary) and Notes.</summary>
+    Protected Function WriteSample(Optional ByVal Name As String = "sample.xml") As String
+        Dim Ds As New DataSet("RsXml")
+        Dim Items As DataTable = Ds.Tables.Add("Items")
+        With Items.Columns.Add("ID", GetType(Int32))
+            .AutoIncrement = True
+            .AutoIncrementSeed = 1
+        End With
+        Items.Columns.Add("Name", GetType(String))
+        Items.Columns.Add("Picture", GetType(Byte()))
+        For Each n In {"alpha", "beta", "gamma", "delta"}
+            Items.Rows.Add(Nothing, n)
+        Next
+        Dim Notes As DataTable = Ds.Tables.Add("Notes")
+        Notes.Columns.Add("Title", GetType(String))
+        Notes.Columns.Add("Note", GetType(String))
+        Notes.Rows.Add("one", "first")
+        Notes.Rows.Add("two", "second")
+        Dim Path As String = IO.Path.Combine(Temp, Name)
+        Ds.WriteXml(Path, XmlWriteMode.WriteSchema)
+        Return Path
+    End Function
+
+    ''' <summary>Open xml on the toolbar, answered with Path.</summary>
+    Protected Sub OpenXml(ByVal frm As frmContent, ByVal Path As String)
+        Answer(ChooseFile(Path))
+        frm.ToolStripButtonOpen.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Protected Shared Function Grid(ByVal frm As frmContent, ByVal Tab As Integer) As ctrlTableGrid
+        frm.TabControlData1.SelectedIndex = Tab
+        Application.DoEvents()
+        Return CType(frm.TabControlData1.TabPages(Tab).Controls(0), ctrlTableGrid)
+    End Function
+
+    Protected Shared Function Column(ByVal g As DataGridView, ByVal Name As String) As String()
+        Return (From r As DataGridViewRow In g.Rows Where Not r.IsNewRow Select CStr(r.Cells(Name).Value)).ToArray
+    End Function
+
+    Protected Shared Sub SelectRows(ByVal g As DataGridView, ParamArray Rows As Integer())
+        g.ClearSelection()
+        For Each i In Rows
+            g.Rows(i).Selected = True
+        Next
+    End Sub
+
+    Protected Shared Function ReadTable(ByVal Path As String, Optional ByVal Table As Integer = 0) As DataTable
+        Dim Ds As New DataSet
+        Ds.ReadXml(Path)
+        Return Ds.Tables(Table)
+    End Function
+End Class
