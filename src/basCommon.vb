@@ -93,9 +93,9 @@ Module basCommon
 
 
     ''' <summary>
-    ''' Splits the exclude value into the flags that SaveControls and ReadControls test: 128
-    ''' SplitContainer, 64 ToolStrip, 32 TreeView, 16 ComboBox, 8 ListView, 4 DataGridView, 2
-    ''' CheckBox and 1 RadioButton. Each flag is subtracted at most once, largest first, so 200
+    ''' Splits the exclude value into the flags that SaveControls and ReadControls test: 256 no
+    ''' grid sort, 128 SplitContainer, 64 ToolStrip, 32 TreeView, 16 ComboBox, 8 ListView, 4
+    ''' DataGridView, 2 CheckBox and 1 RadioButton. Each flag is subtracted at most once, largest first, so 200
     ''' gives 128, 64 and 8.
     ''' </summary>
     Public Function BytesArray(ByVal Int As Integer) As ArrayList
@@ -109,6 +109,11 @@ Module basCommon
         If Int >= 512 Then
             A.Add(512)
             Int = Int - 512
+        End If
+
+        If Int >= 256 Then
+            A.Add(256)
+            Int = Int - 256
         End If
 
         If Int >= 128 Then

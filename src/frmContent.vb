@@ -188,10 +188,10 @@ Public Class frmContent
         ' leaves the form where it is.
         Try
             'Formposition- und Größe
-            Me.Left = Convert.ToInt32(read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\Documents\ProjectList\PosH"))
-            Me.Top = Convert.ToInt32(read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\Documents\ProjectList\PosV"))
-            Me.Width = Convert.ToInt32(read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\Documents\ProjectList\Width"))
-            Me.Height = Convert.ToInt32(read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\Documents\ProjectList\Height"))
+            Me.Left = Convert.ToInt32(read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\PosH"))
+            Me.Top = Convert.ToInt32(read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\PosV"))
+            Me.Width = Convert.ToInt32(read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\Width"))
+            Me.Height = Convert.ToInt32(read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\Height"))
         Catch ex As Exception
 
         End Try
@@ -389,6 +389,8 @@ Public Class frmContent
                 If File.Exists(XmlFile) Then
                     Try
                         RsXml.ReadXml(XmlFile)
+                        ' ReadXml adds the rows as new ones; they are the file's content, not changes.
+                        RsXml.AcceptChanges()
                     Catch ex As Exception
                         MsgBox(txCanNotOpen & ": " & XmlFile, MsgBoxStyle.SystemModal)
                         Exit Sub

@@ -45,8 +45,8 @@ Public MustInherit Class FormTest
         Tickers.Add(Ticker)
         AddHandler Ticker.Tick,
             Sub()
-                Dim Top As Form = Application.OpenForms(Application.OpenForms.Count - 1)
-                If Not Top.Modal Or Seen.Contains(Top) Then Return
+                Dim Top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault
+                If Top Is Nothing OrElse Not Top.Modal Or Seen.Contains(Top) Then Return
                 Seen.Add(Top)
                 If Pending.Count > 0 Then
                     Pending.Dequeue()(Top)
@@ -95,6 +95,50 @@ Public MustInherit Class FormTest
 
     Protected Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(cc) {cc}.Concat(AllControls(cc)))
+    End Function
+
+    Private Shared Function Xdotool(ByVal Args As String) As String()
+        Using p As Process = Process.Start(New ProcessStartInfo("xdotool", Args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim Lines As String() = p.StandardOutput.ReadToEnd.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            p.WaitForExit()
+            Return Lines
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Starts the built program with Args in Folder (a copy of it there, when given) and waits for
+    ''' it to end; with Closing, its window is closed with its Close button once it shows.
+    ''' </summary>
+    Protected Function RunProgram(ByVal Args As String, Optional ByVal Folder As String = Nothing, Optional ByVal Closing As Boolean = False) As Integer
+        Dim Built As String = AppDomain.CurrentDomain.BaseDirectory
+        If Folder Is Nothing Then
+            Folder = Built
+        Else
+            For Each f In IO.Directory.GetFiles(Built, "CalneRio.exe*").Concat(IO.Directory.GetFiles(Built, "System.*.dll"))
+                IO.File.Copy(f, IO.Path.Combine(Folder, IO.Path.GetFileName(f)), True)
+            Next
+        End If
+        Application.DoEvents()
+        Const Search As String = "search --onlyvisible --name ""CALDATEC Table Editor"""
+        Dim Before As String() = Xdotool(Search)
+        Using p As Process = Process.Start(New ProcessStartInfo("mono", "CalneRio.exe " & Args) With {.WorkingDirectory = Folder, .UseShellExecute = False})
+            Try
+                Dim Window As String = Nothing
+                Do While Closing And Window Is Nothing And Not p.HasExited
+                    Threading.Thread.Sleep(500)
+                    Window = Xdotool(Search).Except(Before).FirstOrDefault
+                Loop
+                If Window IsNot Nothing Then
+                    Threading.Thread.Sleep(1000)
+                    Dim Size = Xdotool("getwindowgeometry --shell " & Window).ToDictionary(Function(l) l.Split("="c)(0), Function(l) CInt(l.Split("="c)(1)))
+                    Xdotool(String.Format("mousemove --window {0} {1} {2} click 1", Window, Size("WIDTH") - 41, Size("HEIGHT") - 16))
+                End If
+                Assert.True(p.WaitForExit(60000), "the program did not end")
+                Return p.ExitCode
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
     End Function
 
     ''' <summary>Sample data: Items (auto-increment ID, Name, Picture as base64Binary) and Notes.</summary>
