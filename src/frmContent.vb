@@ -298,6 +298,7 @@ Public Class frmContent
             GetSubFoldercontent(StartupPath, "")
             If AutoSave Then
                 RsXml.WriteXml(xmlPath, XmlWriteMode.WriteSchema)
+                RsXml.AcceptChanges()
             End If
         Catch ex As Exception
 
@@ -321,11 +322,11 @@ Public Class frmContent
                     ElseIf Item.Contains("Thumbs") Then
 
                     Else
-                        ' Size is a rough kilobyte value. 0 stays 0, and 1 to 999 bytes become 1.
-                        ' 1000 to 1024 stay in bytes. Above 1024 it is divided and rounded when
-                        ' stored in the Long: 3000 gives 2.93, which becomes 3.
+                        ' Size is a rough kilobyte value. 0 stays 0, and 1 to 1024 bytes become 1.
+                        ' Above 1024 it is divided and rounded when stored in the Long: 3000 gives
+                        ' 2.93, which becomes 3.
                         Dim filesize As Long = FoundFile.Length
-                        If filesize > 0 And filesize < 1000 Then
+                        If filesize > 0 And filesize <= 1024 Then
                             filesize = 1
                         ElseIf filesize > 1024 Then
                             filesize = filesize / 1024

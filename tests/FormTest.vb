@@ -177,8 +177,9 @@ Public MustInherit Class FormTest
         Return CType(frm.TabControlData1.TabPages(Tab).Controls(0), ctrlTableGrid)
     End Function
 
-    Protected Shared Function Column(ByVal g As DataGridView, ByVal Name As String) As String()
-        Return (From r As DataGridViewRow In g.Rows Where Not r.IsNewRow Select CStr(r.Cells(Name).Value)).ToArray
+    ''' <summary>A column's values in the rows that the grid's binding shows.</summary>
+    Protected Shared Function Column(ByVal ct As ctrlTableGrid, ByVal Name As String) As String()
+        Return (From v As DataRowView In ct.Bs.List Where Not v.IsNew Select CStr(v(Name))).ToArray
     End Function
 
     Protected Shared Sub SelectRows(ByVal g As DataGridView, ParamArray Rows As Integer())
