@@ -37,10 +37,9 @@ Public Class ctrlTableGrid
         DataGridView2.Columns(1).Width = 100
         DataGridView2.Columns(0).DefaultCellStyle.BackColor = Color.LightGray
 
-        ' This assumes the grid columns match Ds.Tables(0) by index, so Bs must be bound to that
-        ' table.
-        For i As Integer = 0 To Ds.Tables(0).Columns.Count - 1 Step 1
-            If Ds.Tables(0).Columns(i).AutoIncrement Or Ds.Tables(0).Columns(i).ReadOnly Then
+        ' The grid columns match Ds.Tables(TableId) by index, the table Bs is bound to.
+        For i As Integer = 0 To Ds.Tables(TableId).Columns.Count - 1 Step 1
+            If Ds.Tables(TableId).Columns(i).AutoIncrement Or Ds.Tables(TableId).Columns(i).ReadOnly Then
                 DataGridView1.Columns(i).ReadOnly = True
                 DataGridView1.Columns(i).DefaultCellStyle.BackColor = Color.LightGray
             End If

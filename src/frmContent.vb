@@ -93,6 +93,8 @@ Public Class frmContent
                 ' WriteSchema keeps the column types (Int32 ID with auto increment, DateTime
                 ' dates) so that ReadXml restores them on reopen.
                 RsXml.WriteXml(xmlPath, Data.XmlWriteMode.WriteSchema)
+                ' What is written is no pending change, so closing does not ask again.
+                RsXml.AcceptChanges()
             Case "MDB"
                 UpdateAllOleDs(RsXml, Connectionstring)
             Case "SQL"
@@ -734,6 +736,67 @@ Public Class frmContent
         End If
         FEdititems.Dispose()
     End Sub
+
+    ''' <summary>
+    ''' ausgewählte zeilen als csv-datei speichern: eine zeile mit den spaltennamen, dann eine je zeile
+    ''' </summary>
+    Private Sub SaveSelectionAsCSVToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveSelectionAsCSVToolStripMenuItem.Click
+        Dim Rows As DataRow() = GetSelectedRows()
+        If Rows.Length = 0 Then
+            Exit Sub
+        End If
+        Dim CsvFile As String = SaveFile("", " (*.csv)|*.csv|(*.*)|*.*")
+        If CsvFile = "" Then
+            Exit Sub
+        End If
+        Dim Lines As New List(Of String)
+        Lines.Add(CsvLine(From Col As DataColumn In Rows(0).Table.Columns Select Col.ColumnName))
+        For Each Row As DataRow In Rows
+            Lines.Add(CsvLine(Row.ItemArray))
+        Next
+        File.WriteAllLines(CsvFile, Lines)
+    End Sub
+
+    ''' <summary>
+    ''' ausgewählte zeilen als xml-datei mit schema speichern, so dass Open xml sie wieder liest
+    ''' </summary>
+    Private Sub SaveSelectedItemsAsXMLToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveSelectedItemsAsXMLToolStripMenuItem.Click
+        Dim Rows As DataRow() = GetSelectedRows()
+        If Rows.Length = 0 Then
+            Exit Sub
+        End If
+        Dim XmlFile As String = SaveFile("", "")
+        If XmlFile = "" Then
+            Exit Sub
+        End If
+        Dim Ds As New DataSet(RsXml.DataSetName)
+        Ds.Tables.Add(Rows(0).Table.Clone)
+        For Each Row As DataRow In Rows
+            Ds.Tables(0).ImportRow(Row)
+        Next
+        Ds.WriteXml(XmlFile, XmlWriteMode.WriteSchema)
+    End Sub
+
+    ''' <summary>
+    ''' The selected rows of the current tab's grid in grid order, without the empty new row.
+    ''' </summary>
+    Private Function GetSelectedRows() As DataRow()
+        Dim C1 As DataGridView = Nothing
+        For Each c As Windows.Forms.Control In TabControlData1.SelectedTab.Controls
+            If TypeOf (c) Is UserControl Then
+                Dim ct As ctrlTableGrid = c
+                C1 = ct.DataGridView1
+            End If
+        Next
+        Return (From dgr As DataGridViewRow In C1.Rows Where dgr.Selected And Not dgr.IsNewRow Select CType(dgr.DataBoundItem, DataRowView).Row).ToArray
+    End Function
+
+    ''' <summary>
+    ''' One CSV line: each value in double quotes, a quote inside doubled, separated by ";".
+    ''' </summary>
+    Private Function CsvLine(ByVal Values As IEnumerable) As String
+        Return String.Join(";", From Value As Object In Values Select """" & Value.ToString.Replace("""", """""") & """")
+    End Function
 
     Private Sub ToolStripButtonOpenMdb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonOpenMdb.Click
         'Formposition- und Größe in Registry sichern

@@ -7,7 +7,8 @@ Public MustInherit Class FormTest
     Implements IDisposable
 
     Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-    Private ReadOnly Tickers As New List(Of Timer)
+    Private ReadOnly Pending As New Queue(Of Action(Of Form))
+    Private Ticker As Timer
     Private ReadOnly Forms As New List(Of Form)
     ''' <summary>Titles of the dialogs that opened without an answer waiting; they were closed.</summary>
     Protected ReadOnly Unanswered As New List(Of String)
@@ -19,9 +20,7 @@ Public MustInherit Class FormTest
     End Sub
 
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
-        For Each t In Tickers
-            t.Dispose()
-        Next
+        Ticker?.Dispose()
         For Each f In Forms
             f.Dispose()
         Next
@@ -37,12 +36,17 @@ Public MustInherit Class FormTest
         Return frm
     End Function
 
-    ''' <summary>Each action answers the next modal dialog that opens; later ones are closed.</summary>
+    ''' <summary>
+    ''' Each action answers the next modal dialog that opens, in turn; a dialog with no action
+    ''' left is closed and its title kept in Unanswered.
+    ''' </summary>
     Protected Sub Answer(ParamArray Actions As Action(Of Form)())
-        Dim Pending As New Queue(Of Action(Of Form))(Actions)
-        Dim Seen As New List(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim Ticker As New Timer With {.Interval = 50}
-        Tickers.Add(Ticker)
+        For Each a In Actions
+            Pending.Enqueue(a)
+        Next
+        If Ticker IsNot Nothing Then Return
+        Dim Seen As New List(Of Form)
+        Ticker = New Timer With {.Interval = 50}
         AddHandler Ticker.Tick,
             Sub()
                 Dim Top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault
