@@ -574,7 +574,7 @@ Public Class frmContent
     Private Sub ToolStripButtonImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonImport.Click
         Dim C1 As DataGridViewCell = GetCurrentCell()
         If Not C1 Is Nothing Then
-            Dim filn As String = OpenFile("bmp; jpg; png", "")
+            Dim filn As String = OpenFile("", " (*.bmp;*.jpg;*.png)|*.bmp;*.jpg;*.png|(*.*)|*.*")
             If File.Exists(filn) Then
                 'bild jetzt landet in der datagirdview-melle
                 Dim map1 As New Bitmap(filn)

@@ -40,6 +40,21 @@ Partial Public Class frmRubberRectangle
         AddHandler Me.MouseUp, AddressOf ctl_MouseUp2
     End Sub
 
+    ''' <summary>
+    ''' The free drag starts at the mouse, the anchor, and ends when the button is released.
+    ''' </summary>
+    Private Sub frmRubberRectangle_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        If Not Me.FixedSize = Nothing Then Exit Sub
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            Me._anchor = New Drawing.Size(MousePosition)
+            Me._Rectangle = New Drawing.Rectangle(MousePosition, Drawing.Size.Empty)
+            AddHandler Me.MouseMove, AddressOf ctl_MouseMove
+            AddHandler Me.MouseUp, AddressOf ctl_MouseUp
+        Else
+            MsgBox(txRubberLeftMouse, MsgBoxStyle.SystemModal)
+        End If
+    End Sub
+
     Private Sub Complete()
         ' Store the result before the selection is cleared.
         Me._Rectangle = Me.CheckRect

@@ -62,7 +62,7 @@ Public MustInherit Class FormTest
         Ticker.Start()
     End Sub
 
-    Private Shared Function Field(ByVal Target As Object, ByVal Name As String) As Object
+    Protected Shared Function Field(ByVal Target As Object, ByVal Name As String) As Object
         Dim t As Type = Target.GetType
         Do Until t.GetField(Name, Hidden) IsNot Nothing
             t = t.BaseType
