@@ -53,7 +53,9 @@ Public MustInherit Class FormTest
                 If Top Is Nothing OrElse Not Top.Modal Or Seen.Contains(Top) Then Return
                 Seen.Add(Top)
                 If Pending.Count > 0 Then
-                    Pending.Dequeue()(Top)
+                    ' Run after the tick, so that a dialog the action opens gets its answer too.
+                    Dim Act As Action(Of Form) = Pending.Dequeue()
+                    Top.BeginInvoke(Sub() Act(Top))
                 Else
                     Unanswered.Add(Top.Text)
                     Top.Close()
