@@ -95,8 +95,8 @@ Module basCommon
     ''' <summary>
     ''' Splits the exclude value into the flags that SaveControls and ReadControls test: 256 no
     ''' grid sort, 128 SplitContainer, 64 ToolStrip, 32 TreeView, 16 ComboBox, 8 ListView, 4
-    ''' DataGridView, 2 CheckBox and 1 RadioButton. Each flag is subtracted at most once, largest first, so 200
-    ''' gives 128, 64 and 8.
+    ''' DataGridView, 2 CheckBox and 1 RadioButton. Each flag is subtracted at most once, largest
+    ''' first, so 200 gives 128, 64 and 8.
     ''' </summary>
     Public Function BytesArray(ByVal Int As Integer) As ArrayList
         Dim A As New ArrayList
@@ -547,12 +547,6 @@ Module basCommon
     End Function
 
     ''' <summary>
-    ''' Increments a code like an odometer. A trailing 9, Z or z wraps to 0, A or a and carries
-    ''' into the rest, and any other last character becomes the next character code. A carry
-    ''' past the first character adds "1". For example, "A9" gives "B0", "ZZ" gives "1AA", and
-    ''' an empty string gives "1".
-    ''' </summary>
-    ''' <summary>
     ''' Encrypts Text for the current Windows user, so that a stored connection string holds no
     ''' plain password. Decrypt gives the text back.
     ''' </summary>
@@ -575,6 +569,12 @@ Module basCommon
         End Try
     End Function
 
+    ''' <summary>
+    ''' Increments a code like an odometer. A trailing 9, Z or z wraps to 0, A or a and carries
+    ''' into the rest, and any other last character becomes the next character code. A carry
+    ''' past the first character adds "1". For example, "A9" gives "B0", "ZZ" gives "1AA", and
+    ''' an empty string gives "1".
+    ''' </summary>
     Public Function AutoNumChar(ByVal num As String) As String
         Dim temp, temp2, Str As String, Char_Num As Integer
         If num.Length = 0 Then num = "0" & num

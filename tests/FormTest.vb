@@ -19,7 +19,7 @@ Public MustInherit Class FormTest
         IO.Directory.CreateDirectory(Temp)
     End Sub
 
-    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+    Public Sub Dispose() Implements IDisposable.Dispose
         Ticker?.Dispose()
         For Each f In Forms
             f.Dispose()
@@ -176,6 +176,14 @@ Public MustInherit Class FormTest
         frm.ToolStripButtonOpen.PerformClick()
         Application.DoEvents()
     End Sub
+
+    ''' <summary>A new main form with the sample data opened.</summary>
+    Protected Function OpenSample(Optional ByRef Path As String = Nothing) As frmContent
+        Path = WriteSample()
+        Dim frm As frmContent = NewContent()
+        OpenXml(frm, Path)
+        Return frm
+    End Function
 
     Protected Shared Function Grid(ByVal frm As frmContent, ByVal Tab As Integer) As ctrlTableGrid
         frm.TabControlData1.SelectedIndex = Tab

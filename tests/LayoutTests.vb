@@ -3,9 +3,8 @@ Public Class LayoutTests
 
     <Fact>
     Sub Window_and_columns_come_back_when_the_file_is_opened_again()
-        Dim Path As String = WriteSample()
-        Dim frm As frmContent = NewContent()
-        OpenXml(frm, Path)
+        Dim Path As String = Nothing
+        Dim frm As frmContent = OpenSample(Path)
         frm.SetBounds(40, 50, 760, 480)
         Dim g As DataGridView = Grid(frm, 0).DataGridView1
         g.Columns("Name").Width = 150
@@ -24,8 +23,7 @@ Public Class LayoutTests
     ''' <summary>The branches that the program's controls take: splitter, filter choice, grids.</summary>
     <Fact>
     Sub SaveControls_and_ReadControls_keep_each_control_under_its_own_name()
-        Dim frm As frmContent = NewContent()
-        OpenXml(frm, WriteSample())
+        Dim frm As frmContent = OpenSample()
         Dim Items As ctrlTableGrid = Grid(frm, 0)
         Dim Notes As ctrlTableGrid = Grid(frm, 1)
         ProgName = "DbEditor\XML"

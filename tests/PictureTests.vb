@@ -19,13 +19,6 @@ Public Class PictureTests
         Return g.CurrentCell
     End Function
 
-    Private Function OpenSample(Optional ByRef Path As String = Nothing) As frmContent
-        Path = WriteSample()
-        Dim frm As frmContent = NewContent()
-        OpenXml(frm, Path)
-        Return frm
-    End Function
-
     <Fact>
     Sub Import_Imagefile_puts_the_chosen_picture_into_the_cell_as_BMP()
         Dim Path As String = Nothing

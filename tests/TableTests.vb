@@ -12,13 +12,6 @@ Public Class TableTests
         ct.Bs.EndEdit()
     End Sub
 
-    Private Function OpenSample(Optional ByRef Path As String = Nothing) As frmContent
-        Path = WriteSample()
-        Dim frm As frmContent = NewContent()
-        OpenXml(frm, Path)
-        Return frm
-    End Function
-
     <Fact>
     Sub Open_xml_and_a_file_on_the_command_line_give_a_tab_per_table()
         Dim Path As String = WriteSample()
