@@ -423,6 +423,9 @@ Public Class frmContent
             End If
 
             ' Tab i is built for table i, and TableId = i relies on that order.
+            ' No tab is selected while the pages go: Mono's TabControl, given the focus of a removed
+            ' page, reads its old SelectedTab and throws.
+            TabControlData1.SelectedIndex = -1
             TabControlData1.TabPages.Clear()
             dbType = "XML"
             ToolStripButtonSaveas.Enabled = True

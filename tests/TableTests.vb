@@ -29,6 +29,21 @@ Public Class TableTests
     End Sub
 
     <Fact>
+    Sub Open_xml_after_a_click_into_a_grid_shows_the_other_file_s_tabs()
+        Dim frm As frmContent = OpenSample()
+        Dim g As DataGridView = Grid(frm, 0).DataGridView1
+        g.Focus()
+        g.CurrentCell = g.Rows(1).Cells("Name")
+        Dim Other As String = IO.Path.Combine(Temp, "other.xml")
+        With New DataSet("RsXml")
+            .Tables.Add("Parts").Columns.Add("Part")
+            .WriteXml(Other, XmlWriteMode.WriteSchema)
+        End With
+        OpenXml(frm, Other)
+        Assert.Equal({"Parts"}, From p As TabPage In frm.TabControlData1.TabPages Select p.Text)
+    End Sub
+
+    <Fact>
     Sub Each_tab_marks_the_read_only_columns_of_its_own_table()
         Dim frm As frmContent = OpenSample()
         Dim Id As DataGridViewColumn = Grid(frm, 0).DataGridView1.Columns("ID")
