@@ -76,9 +76,11 @@ Module basCommon
         KeyOk = "Software\CALDATEC\" & ProgName & "\" & Cn & "\" & Name
         SubKey = "Software\CALDATEC\" & ProgName & "\" & Cn
 
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey(SubKey) Is Nothing Then
-            basRegistry.create_Sub_Key(basRegistry.RegistryRoot.CurrentUser, SubKey)
-        End If
+        Using Key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(SubKey)
+            If Key Is Nothing Then
+                basRegistry.create_Sub_Key(basRegistry.RegistryRoot.CurrentUser, SubKey)
+            End If
+        End Using
 
         basRegistry.set_Key_Value(basRegistry.RegistryRoot.CurrentUser, KeyOk, Value)
 
@@ -184,7 +186,10 @@ Module basCommon
 
         ElseIf (TypeOf (C) Is TreeView And Not A.Contains(32)) Then
             With CType(C, TreeView)
-                SaveKey(.Name, "Tag", .SelectedNode.Tag.ToString)
+                ' Without a selected node, or with one that has no Tag, nothing is stored.
+                If .SelectedNode IsNot Nothing AndAlso .SelectedNode.Tag IsNot Nothing Then
+                    SaveKey(.Name, "Tag", .SelectedNode.Tag.ToString)
+                End If
             End With
         ElseIf (TypeOf (C) Is ComboBox And Not A.Contains(16)) Then
             With CType(C, ComboBox)
@@ -330,7 +335,18 @@ Module basCommon
                     If .Nodes.Count > 0 Then
                         Dim S As String = ReadKey(.Name, "Tag")
                         Try
-                            If S <> "" Then .SelectedNode.Tag = S
+                            ' The node whose Tag was stored is searched at every level and selected.
+                            Dim Ns As New Queue(Of TreeNode)(.Nodes.Cast(Of TreeNode))
+                            Do While S <> "" And Ns.Count > 0
+                                Dim N As TreeNode = Ns.Dequeue()
+                                If N.Tag IsNot Nothing AndAlso N.Tag.ToString = S Then
+                                    .SelectedNode = N
+                                    Exit Do
+                                End If
+                                For Each Ch As TreeNode In N.Nodes
+                                    Ns.Enqueue(Ch)
+                                Next
+                            Loop
                         Catch ex As Exception
 
                         End Try
@@ -543,7 +559,8 @@ Module basCommon
         For Ij As Integer = 2 To 4
             s = s & Asc(Mid(Adds, Ij, 1))
         Next
-        Return Hex(Format(Now, "yyMMddHHmmss") & s)
+        ' The digits can pass the range of a Long, so they are converted as a BigInteger.
+        Return System.Numerics.BigInteger.Parse(Format(Now, "yyMMddHHmmss") & s).ToString("X").TrimStart("0"c)
     End Function
 
     ''' <summary>

@@ -84,12 +84,14 @@ Public Class ctrlTableGrid
 
             For Each dr As DataRow In tbFilter.Rows
 
-                Dim col As String = dr(0).ToString
+                ' Brackets keep a name with spaces or other signs one column; "\" and "]" are
+                ' escaped inside them.
+                Dim col As String = "[" & dr(0).ToString.Replace("\", "\\").Replace("]", "\]") & "]"
                 Dim filter As String = dr(1).ToString
 
                 If filter <> "" Then
 
-                    ' Both * and % work as wildcards, e.g. ab* on column Name becomes Name like
+                    ' Both * and % work as wildcards, e.g. ab* on column Name becomes [Name] like
                     ' 'ab%'.
                     filter = Replace(filter, "*", "%")
 

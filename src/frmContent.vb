@@ -68,7 +68,7 @@ Public Class frmContent
         ' Asks only when the DataSet has pending changes. Settings are already stored by then, so
         ' they are kept whatever the answer.
         If RsXml.GetChanges() IsNot Nothing Then
-            If MsgBox(txSaveData, MsgBoxStyle.SystemModal & MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+            If MsgBox(txSaveData, MsgBoxStyle.SystemModal Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 SaveDb()
             End If
         End If
@@ -149,9 +149,11 @@ Public Class frmContent
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub SaveSettings()
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\CALDATEC\DbEditor") Is Nothing Then
-            create_Sub_Key(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor")
-        End If
+        Using Key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\CALDATEC\DbEditor")
+            If Key Is Nothing Then
+                create_Sub_Key(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor")
+            End If
+        End Using
 
         set_Key_Value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\PosH", Me.Left.ToString)
         set_Key_Value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\PosV", Me.Top.ToString)
@@ -241,13 +243,17 @@ Public Class frmContent
 
         'Wenn xmlpath schon gespeichert, dann start-directory auf xmlPath
         Dim startDir = Application.StartupPath
+        ' The data and path shown are kept, so that a cancelled dialog or a failed read restores
+        ' them.
+        Dim Ds = RsXml
+        Dim xp = xmlPath
         Try
             RsXml = New DataSet("RsXml")
         Catch ex As Exception
             Exit Sub
         End Try
-        ' The previous dbType is kept so a cancelled dialog can restore it. dbType is switched to
-        ' "XML" first so that the remembered XML path is the one read.
+        ' The previous dbType is kept as well. dbType is switched to "XML" first so that the
+        ' remembered XML path is the one read.
         Dim dbt = dbType
         dbType = "XML"
         Dim p = read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\" & dbType & "\xmlPath")
@@ -257,8 +263,12 @@ Public Class frmContent
         xmlPath = OpenFile(startDir, "")
         If File.Exists(xmlPath) Then
             GetXmlRecordset(xmlPath)
-        Else
+        End If
+        ' GetXmlRecordset clears the name when the file can not be read.
+        If xmlPath = "" Then
             dbType = dbt
+            RsXml = Ds
+            xmlPath = xp
         End If
     End Sub
 
@@ -387,7 +397,7 @@ Public Class frmContent
             End If
             Dim ReadError As Boolean = False
             ' The loop runs at most once. It exits on a successful read or flags a missing file. A
-            ' failed read shows a message and leaves the current tabs as they are.
+            ' failed read shows a message, clears the name and leaves the current tabs as they are.
             Do While XmlFile <> "" And ReadError = False
                 If File.Exists(XmlFile) Then
                     Try
@@ -396,6 +406,7 @@ Public Class frmContent
                         RsXml.AcceptChanges()
                     Catch ex As Exception
                         MsgBox(txCanNotOpen & ": " & XmlFile, MsgBoxStyle.SystemModal)
+                        XmlFile = ""
                         Exit Sub
                     End Try
 
@@ -481,7 +492,7 @@ Public Class frmContent
                 Dim MdbFile As String = ""
                 MdbFile = SaveFile("", "(*.mdb)|*.mdb|(*.*)|*.*")
                 If File.Exists(MdbFile) Then
-                    If MsgBox(txReplace, MsgBoxStyle.SystemModal & MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                    If MsgBox(txReplace, MsgBoxStyle.SystemModal Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     End If
                 Else
 
@@ -582,6 +593,7 @@ Public Class frmContent
                 'bild jetzt landet in der datagirdview-melle
                 Dim map1 As New Bitmap(filn)
                 AddPicture(map1, C1)
+                map1.Dispose()
             End If
         End If
     End Sub
@@ -690,7 +702,8 @@ Public Class frmContent
         Dim ColIdx As Integer
 
         ' The selected tab must hold a ctrlTableGrid. If there are several user controls, the last
-        ' one wins.
+        ' one wins. Without a tab there is nothing to edit.
+        If TabControlData1.SelectedTab Is Nothing Then Exit Sub
         For Each c As Windows.Forms.Control In TabControlData1.SelectedTab.Controls
             If TypeOf (c) Is UserControl Then
                 Dim ct As ctrlTableGrid = c
@@ -785,6 +798,7 @@ Public Class frmContent
     ''' </summary>
     Private Function GetSelectedRows() As DataRow()
         Dim C1 As DataGridView = Nothing
+        If TabControlData1.SelectedTab Is Nothing Then Return New DataRow() {}
         For Each c As Windows.Forms.Control In TabControlData1.SelectedTab.Controls
             If TypeOf (c) Is UserControl Then
                 Dim ct As ctrlTableGrid = c
@@ -808,6 +822,7 @@ Public Class frmContent
         ToolStripButtonSaveas.Enabled = False
         'Wenn xmlpath schon gespeichert, dann start-directory auf xmlPath
         Dim startDir = Application.StartupPath
+        Dim Ds = RsXml
         Try
             RsXml = New DataSet("RsMdb")
         Catch ex As Exception
@@ -827,8 +842,9 @@ Public Class frmContent
                 GetMdbRecordset(xmlPath)
             End If
         Else
-            ' On cancel the previous dbType is restored. RsXml has already been replaced above.
+            ' On cancel the previous dbType and data are restored.
             dbType = dbt
+            RsXml = Ds
         End If
     End Sub
 
@@ -861,8 +877,9 @@ Public Class frmContent
                 Try
                     fileDb = New FileInfo(XmlFile)
                     dbExtension = fileDb.Extension
-                    ' ".accdb" uses the ACE 12 provider. Every other extension goes to Jet 4.0.
-                    If dbExtension = ".accdb" Then
+                    ' ".accdb", in any case, uses the ACE 12 provider. Every other extension goes
+                    ' to Jet 4.0.
+                    If dbExtension.ToLower = ".accdb" Then
                         Connectionstring = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & XmlFile & "; Persist Security Info=True"
                     Else
                         Connectionstring = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & XmlFile & "; Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER;Persist Security Info=True"
@@ -971,6 +988,7 @@ Public Class frmContent
                 RsXml.Tables.Add(dt)
             End If
         Next
+        Rs.Close()
 
         TabControlData1.TabPages.Clear()
         dbType = "SQL"

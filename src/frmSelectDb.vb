@@ -239,8 +239,8 @@ Skip_1:
         If s1 <> "" Then ActualPath = s1
 
         s = OpenFile(ActualPath, filter)
-        ' Tag comparison prevents listing the same path twice.
-        If Not CheckFileOnList(s) Then
+        ' Tag comparison prevents listing the same path twice; a cancelled dialog lists nothing.
+        If s <> "" And Not CheckFileOnList(s) Then
             sItem = CreateListItem(s)
             ' Files in state 0 (ready) or 3 (legacy) are remembered in the registry; others are
             ' only shown for this session.

@@ -62,6 +62,34 @@ Public Class LayoutTests
     End Sub
 
     <Fact>
+    Sub A_TreeView_keeps_its_selected_node_by_its_Tag()
+        Dim frm As frmContent = NewContent()
+        Dim Tree As New TreeView With {.Name = "TreeView1"}
+        frm.Controls.Add(Tree)
+        Dim A As TreeNode = Tree.Nodes.Add("a")
+        A.Tag = "a"
+        Dim C As TreeNode = Tree.Nodes.Add("b").Nodes.Add("c")
+        C.Tag = "c"
+        SaveControls(frm)
+        Tree.SelectedNode = C
+        SaveControls(frm)
+        Tree.SelectedNode = A
+        ReadControls(frm)
+        Assert.Same(C, Tree.SelectedNode)
+        Assert.Equal("a", A.Tag)
+        Tree.SelectedNode = C.Parent
+        SaveControls(frm)
+    End Sub
+
+    <Fact>
+    Sub CreateUKey_keeps_the_time_and_three_character_codes_of_any_input()
+        Dim Key As String = CreateUKey("xdef")
+        Dim Digits As String = Numerics.BigInteger.Parse("0" & Key, Globalization.NumberStyles.HexNumber).ToString
+        Assert.Equal(21, Digits.Length)
+        Assert.EndsWith("100101102", Digits)
+    End Sub
+
+    <Fact>
     Sub BytesArray_splits_the_exclude_value_into_its_flags()
         Assert.Equal({128, 64, 8}, BytesArray(200).Cast(Of Integer))
         Assert.Equal({256, 4}, BytesArray(260).Cast(Of Integer))

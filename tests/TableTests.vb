@@ -44,6 +44,26 @@ Public Class TableTests
     End Sub
 
     <Fact>
+    Sub Open_xml_cancelled_or_on_an_unreadable_file_keeps_the_edits_for_Save()
+        Dim Path As String = Nothing
+        Dim frm As frmContent = OpenSample(Path)
+        SetCell(Grid(frm, 1), 0, "Note", "kept")
+        Answer(Press("Cancel"))
+        frm.ToolStripButtonOpen.PerformClick()
+        Dim Bad As String = IO.Path.Combine(Temp, "bad.xml")
+        IO.File.WriteAllText(Bad, "no xml")
+        Answer(ChooseFile(Bad), Press("OK"))
+        frm.ToolStripButtonOpen.PerformClick()
+        Dim Asked As New List(Of String)
+        Answer(Press("Yes", Asked))
+        frm.Close()
+        Assert.Equal({"Save changes?"}, Asked)
+        Assert.Equal("kept", ReadTable(Path, 1).Rows(0)("Note"))
+        Assert.Equal("no xml", IO.File.ReadAllText(Bad))
+        Assert.Empty(Unanswered)
+    End Sub
+
+    <Fact>
     Sub Each_tab_marks_the_read_only_columns_of_its_own_table()
         Dim frm As frmContent = OpenSample()
         Dim Id As DataGridViewColumn = Grid(frm, 0).DataGridView1.Columns("ID")
@@ -96,7 +116,8 @@ Public Class TableTests
     End Sub
 
     <Fact>
-    Sub Edit_changes_nothing_on_Cancel_without_a_checked_column_or_selected_row()
+    Sub Edit_changes_nothing_on_Cancel_without_a_checked_column_selected_row_or_table()
+        NewContent().ToolStripButtonEdit.PerformClick()
         Dim ct As ctrlTableGrid = Grid(OpenSample(), 0)
         Dim frm As frmContent = ct.ParentForm
         SelectRows(ct.DataGridView1, 0)
@@ -156,7 +177,8 @@ Public Class TableTests
     End Sub
 
     <Fact>
-    Sub Export_writes_nothing_without_selected_rows_or_when_cancelled()
+    Sub Export_writes_nothing_without_a_table_or_selected_rows_or_when_cancelled()
+        NewContent().SaveSelectionAsCSVToolStripMenuItem.PerformClick()
         Dim frm As frmContent = OpenSample()
         Grid(frm, 0).DataGridView1.ClearSelection()
         Answer()
