@@ -484,7 +484,13 @@ Public Class frmContent
     Private Sub ToolStripButtonSaveas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonSaveas.Click
         Select Case dbType
             Case "XML"
+                Dim xp = xmlPath
                 xmlPath = SaveFile("", "")
+                ' A cancelled dialog writes nothing and keeps the file's name.
+                If xmlPath = "" Then
+                    xmlPath = xp
+                    Exit Sub
+                End If
                 RsXml.WriteXml(xmlPath, XmlWriteMode.WriteSchema)
                 ' The file is reloaded so that the tabs show the newly written file.
                 GetXmlRecordset(xmlPath)

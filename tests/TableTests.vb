@@ -140,8 +140,12 @@ Public Class TableTests
 
     <Fact>
     Sub Saveas_writes_and_reopens_a_new_file_and_Save_writes_it_with_its_schema()
-        Dim frm As frmContent = OpenSample()
+        Dim Sample As String = Nothing
+        Dim frm As frmContent = OpenSample(Sample)
         SetCell(Grid(frm, 1), 0, "Title", "uno")
+        Answer(Press("Cancel"))
+        frm.ToolStripButtonSaveas.PerformClick()
+        Assert.Equal(Sample, Field(frm, "xmlPath"))
         Dim Path As String = IO.Path.Combine(Temp, "copy.xml")
         Answer(ChooseFile(Path))
         frm.ToolStripButtonSaveas.PerformClick()
