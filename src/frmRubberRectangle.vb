@@ -11,8 +11,8 @@ Partial Public Class frmRubberRectangle
 
 
     Private Sub frmRubberRectangle_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
-        If e.KeyCode = 27 _
-        Or e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Escape _
+        Or e.KeyCode = Keys.Enter Then
             Complete()
         End If
     End Sub
@@ -96,19 +96,19 @@ Partial Public Class frmRubberRectangle
     ''' <summary>
     ''' Flips negative sizes, e.g. X=100, Width=-40 becomes X=60, Width=40.
     ''' </summary>
-    Private Function CheckRect()
+    Private Function CheckRect() As Drawing.Rectangle
         Dim rect As Drawing.Rectangle = Me._Rectangle
         With rect
-            Dim oben As Double = .Bottom
-            Dim unten As Double = .Top
+            Dim unten As Double = .Bottom
+            Dim oben As Double = .Top
             Dim links As Double = .Left
             Dim rechts As Double = .Right
 
             If rechts < links Then .X = rechts
-            If unten > oben Then .Y = oben
+            If oben > unten Then .Y = unten
 
             .Width = Math.Abs(rechts - links)
-            .Height = Math.Abs(oben - unten)
+            .Height = Math.Abs(unten - oben)
 
             Return rect
         End With
@@ -124,11 +124,9 @@ Partial Public Class frmRubberRectangle
         ' Erase the frame at its old size before resizing it.
         Me.DrawRect()
         Me.Hide()
-        With MousePosition
-            ' The size is the cursor position minus the anchor, so dragging up or left gives a
-            ' negative width or height.
-            Me._Rectangle.Size = New Drawing.Size(MousePosition - Me._anchor)
-        End With
+        ' The size is the cursor position minus the anchor, so dragging up or left gives a
+        ' negative width or height.
+        Me._Rectangle.Size = New Drawing.Size(MousePosition - Me._anchor)
         Me.Show()
         Me.DrawRect()
     End Sub
