@@ -69,7 +69,7 @@ Public Class ctrlTableGrid
 
     End Sub
 
-    Private Sub DataGridView2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView2.KeyUp
+    Private Sub DataGridView2_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView2.KeyUp
         If e.KeyCode = Keys.Enter Then SetFilter()
     End Sub
 

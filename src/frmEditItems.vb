@@ -4,7 +4,7 @@ Public Class frmEditItems
     Dim Starting As Boolean = True
     Public ColIdx As Integer
 
-    Private Sub frmCheckList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEditItems_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' C must be set before showing; without it the form closes at once.
         If C Is Nothing Then Me.Close() : Exit Sub
         For Each CH As DataGridViewColumn In C.Columns
@@ -28,7 +28,7 @@ Public Class frmEditItems
     ''' ItemCheck fires before the state changes, so the clicked item is judged by e.NewValue.
     ''' Starting blocks reentry while the others are unchecked, so at most one stays checked.
     ''' </summary>
-    Private Sub ListView1_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles ListViewColumns.ItemCheck
+    Private Sub ListViewColumns_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles ListViewColumns.ItemCheck
         If Not Starting Then
             Starting = True
             For Kol As Integer = 0 To ListViewColumns.Items.Count - 1
