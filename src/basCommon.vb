@@ -391,7 +391,7 @@ Module basCommon
                             W = C.Name & "-I"
                             DR = DS.Tables(0).NewRow()
                             DR(1) = .Columns(I).Text
-                            S = ReadKey(.Name, .Columns(I).Text & "I").ToString
+                            S = ReadKey(.Name, .Columns(I).Text & "I")
                             If S <> "" Then DR(0) = ReadKey(.Name, .Columns(I).Text & "I")
                             DS.Tables(0).Rows.Add(DR)
                         Next

@@ -171,7 +171,6 @@ Public Class frmContent
             ' the same dbType, so stored control state is found again.
             ProgName = "DbEditor\" & dbType
             For Each c As Control In Controls
-                Dim s As String = c.Name
                 SaveControls(c, 0)
             Next
 
@@ -205,8 +204,6 @@ Public Class frmContent
             ' This must equal the ProgName used in SaveSettings for the same dbType.
             ProgName = "DbEditor\" & dbType
             For Each c As Control In Controls
-                Dim s As String = c.Name
-
                 ReadControls(c, 0)
             Next
 
@@ -699,8 +696,6 @@ Public Class frmContent
     Private Sub ToolStripButtonEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonEdit.Click
 
         Dim C1 As DataGridView = Nothing
-        Dim rsC1 As DataSet = RsXml
-        Dim Strg As String = ""
         Dim TxVorne As String
         Dim TxHinten As String
         Dim TxVon As String
@@ -714,7 +709,6 @@ Public Class frmContent
             If TypeOf (c) Is UserControl Then
                 Dim ct As ctrlTableGrid = c
                 C1 = ct.DataGridView1
-                Strg = C1.Tag
             End If
         Next
         If C1.SelectedRows.Count = 0 Then
@@ -745,8 +739,7 @@ Public Class frmContent
                 ' "abc.txt", From ".txt", To ".xml", front "x_" and back "_1", the result is
                 ' "x_abc.xml_1".
                 If Not dgr.Cells(ColIdx).Value Is Nothing Then
-                    Dim dgval As String = dgr.Cells(ColIdx).Value.ToString
-                    Dim val As String = dgval
+                    Dim val As String = dgr.Cells(ColIdx).Value.ToString
                     If TxVon <> "" Then
                         val = Replace(val, TxVon, TxBis)
                     End If
@@ -826,8 +819,6 @@ Public Class frmContent
         SaveSettings()
 
         ToolStripButtonSaveas.Enabled = False
-        'Wenn xmlpath schon gespeichert, dann start-directory auf xmlPath
-        Dim startDir = Application.StartupPath
         Dim Ds = RsXml
         Try
             RsXml = New DataSet("RsMdb")
@@ -878,7 +869,6 @@ Public Class frmContent
             If (RsXml.Tables.Count > 0) Then
                 RsXml = New DataSet("RsMdb")
             End If
-            Dim ReadError As Boolean = False
             If File.Exists(XmlFile) Then
                 Try
                     fileDb = New FileInfo(XmlFile)
@@ -896,7 +886,6 @@ Public Class frmContent
                         ' and the outer Catch ends the load.
                         Rs.Open()
                     Catch ex As Exception
-                        Dim errNumber = Err.Number
                         MsgBox(Err.Description, MsgBoxStyle.SystemModal)
                     End Try
                     'safes all tables
@@ -975,9 +964,7 @@ Public Class frmContent
         End Try
 
         Dim da As System.Data.SqlClient.SqlDataAdapter
-        Dim da1 As System.Data.SqlClient.SqlDataAdapter
         Dim ds As DataSet
-        Dim ds1 As DataSet
 
         RsXml = New DataSet("RsSql")
         ' In SQL Server, xtype 'u' lists user tables. dtproperties is left out.
@@ -989,8 +976,8 @@ Public Class frmContent
             Dim TableName = ds.Tables(0).Rows(i).Item(0).ToString
             If Not TableName.Contains("|") Then
                 Dim dt As New DataTable(TableName)
-                Dim da1n As New Data.SqlClient.SqlDataAdapter("SELECT * FROM [" & TableName.Replace("]", "]]") & "]", Rs)
-                da1n.Fill(dt)
+                Dim da1 As New Data.SqlClient.SqlDataAdapter("SELECT * FROM [" & TableName.Replace("]", "]]") & "]", Rs)
+                da1.Fill(dt)
                 RsXml.Tables.Add(dt)
             End If
         Next

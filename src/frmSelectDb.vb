@@ -36,9 +36,7 @@ Public Class frmSelectDb
         ' The active database is added first and kept in sItem so it, not the first list row, gets
         ' the initial selection.
         If dbPath <> "" Then
-            Dim LastItem As ListViewItem = Nothing ' Initialize list-selection-item
-            LastItem = CreateListItem(dbPath)
-            sItem = LastItem
+            sItem = CreateListItem(dbPath)
         End If
 
         ' Reads numbered slots dbpath0 to dbpath90; a slot equal to the active dbpath is skipped
@@ -50,8 +48,7 @@ Public Class frmSelectDb
                 dbKey = read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\dbpath" & x.ToString())
 
                 If dbKey <> "" And dbKey <> dbPath Then
-                    Dim LastItem As ListViewItem = Nothing ' Initialize list-selection-item
-                    LastItem = CreateListItem(dbKey)
+                    CreateListItem(dbKey)
                 End If
 
             Catch ex As Exception
@@ -323,7 +320,6 @@ Skip_1:
         Dim fItem As ListViewItem = Nothing
         Try
             fItem = Me.ListView1.SelectedItems(0)
-            Dim dbFile As String = fItem.SubItems(3).Text
 
             If MsgBox(txDeleteRecords, MsgBoxStyle.SystemModal Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 Dim Pathname As String
