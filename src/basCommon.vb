@@ -556,8 +556,8 @@ Module basCommon
         ' used are "b", "X" and "X", which give the codes 98, 88 and 88.
         If Adds.Length < 5 Then Adds = Adds & "XXXXX"
         Dim s As String = ""
-        For Ij As Integer = 2 To 4
-            s = s & Asc(Mid(Adds, Ij, 1))
+        For I As Integer = 2 To 4
+            s = s & Asc(Mid(Adds, I, 1))
         Next
         ' The digits can pass the range of a Long, so they are converted as a BigInteger.
         Return System.Numerics.BigInteger.Parse(Format(Now, "yyMMddHHmmss") & s).ToString("X").TrimStart("0"c)
@@ -593,27 +593,27 @@ Module basCommon
     ''' an empty string gives "1".
     ''' </summary>
     Public Function AutoNumChar(ByVal num As String) As String
-        Dim temp, temp2, Str As String, Char_Num As Integer
+        Dim Result, Prefix, NextPrefix As String, Char_Num As Integer
         If num.Length = 0 Then num = "0" & num
         Try
-            temp2 = Mid(num, 1, num.Length - 1)
+            Prefix = Mid(num, 1, num.Length - 1)
             If Mid(num, num.Length) = "9" Then
-                Str = AutoNumChar(temp2)
-                temp = Str & "0"
+                NextPrefix = AutoNumChar(Prefix)
+                Result = NextPrefix & "0"
             ElseIf Mid(num, num.Length) = "Z" Then
-                Str = AutoNumChar(temp2)
-                temp = Str & "A"
+                NextPrefix = AutoNumChar(Prefix)
+                Result = NextPrefix & "A"
             ElseIf Mid(num, num.Length) = "z" Then
-                Str = AutoNumChar(temp2)
-                temp = Str & "a"
+                NextPrefix = AutoNumChar(Prefix)
+                Result = NextPrefix & "a"
             Else
                 Char_Num = Asc(Mid(num, num.Length))
-                temp = temp2 & Chr(Char_Num + 1)
+                Result = Prefix & Chr(Char_Num + 1)
             End If
         Catch ex As Exception
-            temp = ""
+            Result = ""
         End Try
-        Return temp
+        Return Result
 
     End Function
 

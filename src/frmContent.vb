@@ -365,12 +365,12 @@ Public Class frmContent
     ''' </summary>
     Private Sub GetSubFoldercontent(ByVal Location As String, ByVal Dir As String)
         Try
-            Dim Files() As String = System.IO.Directory.GetDirectories(Location) 'liefert alle Unterordner
+            Dim Folders() As String = System.IO.Directory.GetDirectories(Location) 'liefert alle Unterordner
 
-            For Each Item In Files
-                Dim FoundFile As New DirectoryInfo(Item)
-                GetAllFiles(Item, Dir & FoundFile.Name & "\")
-                GetSubFoldercontent(Item, Dir & FoundFile.Name & "\")
+            For Each Item In Folders
+                Dim FoundFolder As New DirectoryInfo(Item)
+                GetAllFiles(Item, Dir & FoundFolder.Name & "\")
+                GetSubFoldercontent(Item, Dir & FoundFolder.Name & "\")
             Next
         Catch ex As Exception
 

@@ -1,6 +1,6 @@
 Public Class frmSQLLogin
     Public sqlserver As String = ""
-    Public SqlTable As String = ""
+    Public SqlDatabase As String = ""
 
     Public txServerAndDb As String = "Please enter server and database"
 
@@ -10,12 +10,12 @@ Public Class frmSQLLogin
             Exit Sub
         End If
         sqlserver = TextBoxServer.Text
-        SqlTable = TextBoxDatabase.Text
+        SqlDatabase = TextBoxDatabase.Text
 
         ' Without a user the login is the Windows account.
         Dim ConnString As New SqlClient.SqlConnectionStringBuilder
         ConnString.DataSource = sqlserver
-        ConnString.InitialCatalog = SqlTable
+        ConnString.InitialCatalog = SqlDatabase
         If TextBoxUser.Text = "" Then
             ConnString.IntegratedSecurity = True
         Else
@@ -25,7 +25,7 @@ Public Class frmSQLLogin
 
         ' Stored encrypted under the name that frmSelectDb lists, "server/database" with the
         ' server's backslashes made /, where GetSQLRecordset reads it.
-        set_Key_Value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\" & Replace(sqlserver, "\", "/") & "/" & SqlTable & "\SQLConnString", Encrypt(ConnString.ConnectionString))
+        set_Key_Value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\" & Replace(sqlserver, "\", "/") & "/" & SqlDatabase & "\SQLConnString", Encrypt(ConnString.ConnectionString))
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()

@@ -349,9 +349,9 @@ Skip_1:
         Dim frmSQL As New frmSQLLogin
 
         If frmSQL.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' Example: server "HOST\SQLEXPRESS" and table "Db1" become "SQL HOST/SQLEXPRESS/Db1".
+            ' Example: server "HOST\SQLEXPRESS" and database "Db1" become "SQL HOST/SQLEXPRESS/Db1".
             Dim server As String = Replace(frmSQL.sqlserver, "\", "/")
-            Dim sqlstring As String = "SQL " & server & "/" & frmSQL.SqlTable
+            Dim sqlstring As String = "SQL " & server & "/" & frmSQL.SqlDatabase
             Dim item As ListViewItem
             ' Save to registry and create item in control
             SaveItemToRegistry(sqlstring)

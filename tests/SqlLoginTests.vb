@@ -12,7 +12,7 @@ Public Class SqlLoginTests
 
     ''' <summary>The connection string stored for the entry that frmSelectDb lists after OK.</summary>
     Private Shared Function Stored(ByVal Login As frmSQLLogin) As String
-        Dim Entry As String = "SQL " & Replace(Login.sqlserver, "\", "/") & "/" & Login.SqlTable
+        Dim Entry As String = "SQL " & Replace(Login.sqlserver, "\", "/") & "/" & Login.SqlDatabase
         Return read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\DbEditor\" & Mid(Entry, 5) & "\SQLConnString")
     End Function
 
@@ -21,7 +21,7 @@ Public Class SqlLoginTests
         Using Login As New frmSQLLogin
             Answer(Sub(f) Fill(f, "HOST\SQLEXPRESS", "Db1", "sa"))
             Assert.Equal(DialogResult.OK, Login.ShowDialog())
-            Assert.Equal({"HOST\SQLEXPRESS", "Db1"}, {Login.sqlserver, Login.SqlTable})
+            Assert.Equal({"HOST\SQLEXPRESS", "Db1"}, {Login.sqlserver, Login.SqlDatabase})
             Assert.DoesNotContain("secret", Stored(Login))
             Dim Conn As New SqlClient.SqlConnectionStringBuilder(Decrypt(Stored(Login)))
             Assert.Equal({"HOST\SQLEXPRESS", "Db1", "sa", "secret"}, {Conn.DataSource, Conn.InitialCatalog, Conn.UserID, Conn.Password})
