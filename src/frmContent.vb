@@ -702,15 +702,9 @@ Public Class frmContent
         Dim TxBis As String
         Dim ColIdx As Integer
 
-        ' The selected tab must hold a ctrlTableGrid. If there are several user controls, the last
-        ' one wins. Without a tab there is nothing to edit.
-        If TabControlData1.SelectedTab Is Nothing Then Exit Sub
-        For Each c As Windows.Forms.Control In TabControlData1.SelectedTab.Controls
-            If TypeOf (c) Is UserControl Then
-                Dim ct As ctrlTableGrid = c
-                C1 = ct.DataGridView1
-            End If
-        Next
+        ' Without a tab there is nothing to edit.
+        C1 = GetSelectedGrid()
+        If C1 Is Nothing Then Exit Sub
         If C1.SelectedRows.Count = 0 Then
             Exit Sub
         End If
@@ -793,17 +787,27 @@ Public Class frmContent
     End Sub
 
     ''' <summary>
-    ''' The selected rows of the current tab's grid in grid order, without the empty new row.
+    ''' The grid of the selected tab's ctrlTableGrid, or Nothing without a tab. If there are
+    ''' several user controls, the last one wins.
     ''' </summary>
-    Private Function GetSelectedRows() As DataRow()
+    Private Function GetSelectedGrid() As DataGridView
         Dim C1 As DataGridView = Nothing
-        If TabControlData1.SelectedTab Is Nothing Then Return New DataRow() {}
+        If TabControlData1.SelectedTab Is Nothing Then Return Nothing
         For Each c As Windows.Forms.Control In TabControlData1.SelectedTab.Controls
             If TypeOf (c) Is UserControl Then
                 Dim ct As ctrlTableGrid = c
                 C1 = ct.DataGridView1
             End If
         Next
+        Return C1
+    End Function
+
+    ''' <summary>
+    ''' The selected rows of the current tab's grid in grid order, without the empty new row.
+    ''' </summary>
+    Private Function GetSelectedRows() As DataRow()
+        Dim C1 As DataGridView = GetSelectedGrid()
+        If C1 Is Nothing Then Return New DataRow() {}
         Return (From dgr As DataGridViewRow In C1.Rows Where dgr.Selected And Not dgr.IsNewRow Select CType(dgr.DataBoundItem, DataRowView).Row).ToArray
     End Function
 
